@@ -1,0 +1,53 @@
+Partial Class Phoebus
+    Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents PhoebusMenu As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents KryptonManager1 As ComponentFactory.Krypton.Toolkit.KryptonManager
+    Friend WithEvents KryptonPalette1 As ComponentFactory.Krypton.Toolkit.KryptonPalette
+    Friend WithEvents MnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhoebusGround As ComponentFactory.Krypton.Toolkit.KryptonSplitContainer
+    Friend WithEvents Navigator As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents mnuParameters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSkins As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WorkSpaceNavigator As ComponentFactory.Krypton.Navigator.KryptonNavigator
+    Friend WithEvents txtStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripSplitButton1 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents txtUserInfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnuCD As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSkinSystem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSkinOffice2003 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSkinVistaBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSkinVistaBlack As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSkinVistaGray As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MnuSkinCustom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuImportSkin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Exiting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_NavigatorMode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSkinSparkleBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSkinSparkleOrange As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSkinSparklePurple As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLANG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFlagEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFlagVI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFormMax As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents btnFormMin As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents btnFormClose As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btsBE As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents btsLDG As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
+    Friend WithEvents Dashboard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCalculator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuEmbededSkin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFlagRU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRefreshRefData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miniHome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuVocabulary As System.Windows.Forms.ToolStripMenuItem
+End Class
