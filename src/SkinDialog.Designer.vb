@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class SkinDialog
     Inherits ComponentFactory.Krypton.Toolkit.KryptonForm
 
