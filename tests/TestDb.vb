@@ -38,7 +38,7 @@ Public Module TestDb
 
     ''' <summary>
     ''' While the result is not disposed, every modal form that opens is passed to fill (if any) and
-    ''' then closed with the given result.
+    ''' then, unless fill gave it a result, closed with the given one.
     ''' </summary>
     Public Function AutoClose(result As DialogResult, Optional fill As Action(Of Form) = Nothing) As IDisposable
         Return New DialogCloser(result, fill)
@@ -55,7 +55,7 @@ Public Module TestDb
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                         If f.Modal AndAlso f.Visible Then
                             fill?.Invoke(f)
-                            If Not f.IsDisposed AndAlso f.Visible Then f.DialogResult = result
+                            If Not f.IsDisposed AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = result
                         End If
                     Next
                 End Sub

@@ -1,0 +1,93 @@
+Namespace BO
+    ''' <summary>
+    ''' Installs and repairs the program's tables: every CREATE TABLE of the embedded Schema.sql whose
+    ''' table is missing is run. A new user table gets the ADMIN user (empty password) and role.
+    ''' </summary>
+    Public Class DBO
+        Public Shared Sub CheckAndRepairDatabase(ByRef msg As String)
+            msg = RepairTables()
+        End Sub
+
+        Public Shared Function VerifyingAndRepair_All_DBOs() As String
+            Dim msg = RepairTables()
+            Return If(msg = "", "Database is up to date", msg)
+        End Function
+
+        Public Shared Sub VerifyAndRepair_CurrentEntity()
+            Dim msg = RepairTables()
+            If msg <> "" Then Helper.TextLogger.Log(msg)
+        End Sub
+
+        Private Shared Function RepairTables() As String
+            Dim sql As String
+            Using s = GetType(DBO).Assembly.GetManifestResourceStream("pbs.BO.Schema.sql"), r As New IO.StreamReader(s)
+                sql = r.ReadToEnd
+            End Using
+            Dim created As New List(Of String)
+            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(sql, "^\s*CREATE TABLE\s+(\w+)[\s\S]*?;\s*$", Text.RegularExpressions.RegexOptions.Multiline)
+                Dim table = m.Groups(1).Value
+                If Not DB.DatabaseHelpers.TableExists(table) Then
+                    Helper.ConnectionFactory.ExecuteNonQuery(m.Value.Trim)
+                    created.Add(table)
+                End If
+            Next
+            If created.Contains("pbs_USERS") Then
+                Helper.ConnectionFactory.ExecuteNonQuery("INSERT INTO pbs_ROLES (role_id, is_admin) VALUES (@p0, true) ON CONFLICT (role_id) DO NOTHING", "ADMIN")
+                Helper.ConnectionFactory.ExecuteNonQuery("INSERT INTO pbs_USERS (user_code, password_hash, role_id, never_login) VALUES (@p0, @p1, @p0, true)", "ADMIN", UsrMan.pbsPrincipal.HashPassword(""))
+            End If
+            If created.Count = 0 Then Return ""
+            Return "Tables created: " & String.Join(", ", created) & If(created.Contains("pbs_USERS"), Environment.NewLine & "User ADMIN created with an empty password", "")
+        End Function
+
+        ''' <summary>A value of pbs_INSTAL, or def when the key is missing.</summary>
+        Friend Shared Function InstalValue(key As String, def As String) As String
+            Dim v = Helper.ConnectionFactory.ExecuteScalar("SELECT inst_value FROM pbs_INSTAL WHERE inst_key = @p0", key)
+            Return If(v Is Nothing, def, CStr(v))
+        End Function
+    End Class
+
+    ''' <summary>The action log (pbs_ALOG).</summary>
+    Public Class ALOG
+        Public Shared Sub Log(LogType As String, logKey As String, Msg As String, pActivity As String)
+            Write(LogType, logKey, Msg, pActivity, "")
+        End Sub
+
+        Public Shared Sub Log(source As Object, pActivity As String, DTB As String, extra As Object)
+            Write(If(source Is Nothing, "", Left(source.GetType.Name, 30)), "", If(source Is Nothing, "", source.ToString), pActivity, DTB)
+        End Sub
+
+        Private Shared Sub Write(logType As String, logKey As String, msg As String, activity As String, dtb As String)
+            If String.IsNullOrEmpty(dtb) Then dtb = Helper.Context.pbsContext.CurrentBECode
+            Helper.ConnectionFactory.ExecuteNonQuery("INSERT INTO pbs_ALOG (user_code, log_type, log_key, msg, activity, dtb) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                Helper.Context.pbsContext.CurrentUserCode, If(logType, ""), If(logKey, ""), If(msg, ""), If(activity, ""), If(dtb, ""))
+        End Sub
+    End Class
+End Namespace
+
+Namespace BO.DB
+    Public Class DatabaseHelpers
+        Public Shared ReadOnly Property UserTableExists As Boolean
+            Get
+                Return TableExists("pbs_USERS")
+            End Get
+        End Property
+
+        Public Shared Function TableExists(tableName As String) As Boolean
+            Return CBool(Helper.ConnectionFactory.ExecuteScalar("SELECT to_regclass(@p0) IS NOT NULL", tableName))
+        End Function
+    End Class
+
+    Public Class Database
+        ''' <summary>The SQL database of the current connection.</summary>
+        Public Shared ReadOnly Property DefaultDB As String
+            Get
+                Return Helper.Context.pbsContext.SQLDatabase
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>The connection service registered at start; connections come from Helper.ConnectionFactory.</summary>
+    Public Class DBConnectionStringService
+        Implements Helper.DataServices.IDBConnectionService
+    End Class
+End Namespace
