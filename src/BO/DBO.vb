@@ -41,8 +41,8 @@ Namespace BO
 
         ''' <summary>A value of pbs_INSTAL, or def when the key is missing.</summary>
         Friend Shared Function InstalValue(key As String, def As String) As String
-            Dim v = Helper.ConnectionFactory.ExecuteScalar("SELECT inst_value FROM pbs_INSTAL WHERE inst_key = @p0", key)
-            Return If(v Is Nothing, def, CStr(v))
+            Dim repo As New Helper.ConfigService.INSTALRepository()
+            Return If(repo.DataExists(key), repo.LoadFromRepository(key, False), def)
         End Function
     End Class
 
