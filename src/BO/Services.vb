@@ -24,8 +24,12 @@ Namespace BO
     End Class
 
     Public Class FlexelReporter
-        ''' <summary>The shared template folder on the server (a setting; empty = none).</summary>
-        Public Shared _ServerReportTemplatesFolder As String = String.Empty
+        ''' <summary>The shared template folder on the server: the pbs_INSTAL setting "ServerReportTemplatesFolder" (empty = none).</summary>
+        Public Shared ReadOnly Property _ServerReportTemplatesFolder As String
+            Get
+                Return DBO.InstalValue("ServerReportTemplatesFolder", String.Empty)
+            End Get
+        End Property
     End Class
 
     Public Class GridInitialLayout
