@@ -14,7 +14,7 @@ Partial Public Class Phoebus
 	Implements IPartHost, UIServices.IAlertService
 
 	Private _args As pbsCmdArgs
-	Private _currentModule As String
+	Private _currentModule As String = String.Empty
 	Dim treeloadingFlag As Boolean
 
 	Dim _width As Integer
@@ -397,7 +397,7 @@ Partial Public Class Phoebus
 	Private Sub Navigator_SelectedPageChanged(sender As Object, e As EventArgs) Handles Navigator.SelectedPageChanged
 		If (Navigator.SelectedPage Is Nothing) Then Exit Sub
 		If Context.pbsContext.CurrentBECode() = "***" Then
-			If Navigator.SelectedPage.Name <> "PS" Then
+			If Navigator.SelectedPage.Name <> "modPS" Then
 				LaunchCmd("CD_EXE", Nothing, Nothing)
 			End If
 		Else
