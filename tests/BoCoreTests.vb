@@ -1,5 +1,3 @@
-Imports pbs.Helper.Context
-
 Public Class BoCoreTests
 
     Public Sub New()

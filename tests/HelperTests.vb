@@ -1,5 +1,3 @@
-Imports pbs.Helper
-
 Public Class HelperTests
 
     <Fact>

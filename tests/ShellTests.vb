@@ -1,10 +1,3 @@
-Imports System.Reflection
-Imports pbs
-Imports pbs.Helper.Context
-Imports pbs.BO
-Imports KT = ComponentFactory.Krypton.Toolkit
-Imports KN = ComponentFactory.Krypton.Navigator
-
 ''' <summary>Issue 8: one test per job of PLAN.md, through the shell's own code.</summary>
 Public Class ShellTests
 

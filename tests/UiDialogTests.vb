@@ -1,5 +1,3 @@
-Imports pbs.UI
-
 ''' <summary>Issue 6: the UI dialogs and helpers.</summary>
 Public Class UiDialogTests
 
