@@ -39,10 +39,10 @@ Namespace BO
             Return "Tables created: " & String.Join(", ", created) & If(created.Contains("pbs_USERS"), Environment.NewLine & "User ADMIN created with an empty password", "")
         End Function
 
-        ''' <summary>A value of pbs_INSTAL, or def when the key is missing.</summary>
+        ''' <summary>A value of pbs_INSTAL, or def when the key is missing or empty.</summary>
         Friend Shared Function InstalValue(key As String, def As String) As String
-            Dim repo As New Helper.ConfigService.INSTALRepository()
-            Return If(repo.DataExists(key), repo.LoadFromRepository(key, False), def)
+            Dim v As String = New Helper.ConfigService.INSTALRepository().LoadFromRepository(key, False)
+            Return If(v = String.Empty, def, v)
         End Function
     End Class
 

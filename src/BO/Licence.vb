@@ -29,10 +29,10 @@ Namespace BO
 
         ''' <summary>Nothing unless a serial is stored and the validation accepts it.</summary>
         Public Shared Function FetchSerialInfo() As PhoebusSerialInfo
-            Dim content = Helper.ConnectionFactory.ExecuteScalar("SELECT inst_value FROM pbs_INSTAL WHERE inst_key = @p0", SerialKey)
-            If content Is Nothing Then Return Nothing
+            Dim content As String = DBO.InstalValue(SerialKey, String.Empty)
+            If content = String.Empty Then Return Nothing
             Dim reason As String = String.Empty
-            Dim license = SPC.Licensing.SerialValidation.Validate(CStr(content), reason)
+            Dim license = SPC.Licensing.SerialValidation.Validate(content, reason)
             If license Is Nothing Then Return Nothing
             Return New PhoebusSerialInfo(license)
         End Function
