@@ -58,7 +58,7 @@ Public Class FolderProvider
         Return String.Empty
     End Function
 
-    Private Shared Function ExePath() As String
+    Friend Shared Function ExePath() As String
         ' Without an HTTP context the file sits beside the executable. On the web it sits in the
         ' site root.
         If System.Web.HttpContext.Current Is Nothing Then

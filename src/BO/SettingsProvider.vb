@@ -41,7 +41,7 @@ Namespace BO
         End Function
 
         Friend Shared Function SettingsFile() As String
-            Return IO.Path.Combine(IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), "Settings.PhoebusConfig")
+            Return IO.Path.Combine(FolderProvider.ExePath, "Settings.PhoebusConfig")
         End Function
 
         ''' <summary>Resets every setting to its default, then reads the values the file holds.</summary>
