@@ -1,62 +1,82 @@
 Namespace UI
 
-    ''' <summary>CD_EXE: lists the business entities and switches to the chosen one.</summary>
-    Public Class CDUI
+    ''' <summary>
+    ''' A list of codes to switch to: choosing one switches, has the shell reload its header and
+    ''' trees, and closes the part.
+    ''' </summary>
+    Public MustInherit Class CodeChooserUI
         Inherits UIPart
 
         Private ReadOnly _grid As DataGridView
 
-        Public Sub New()
-            MyBase.New("CD_EXE", "Change Database", "pbs.BO.PS.CD")
+        Protected Sub New(id As String, title As String, key As String)
+            MyBase.New(id, title, key)
             _grid = AddGrid(True)
             AddButton("Select", AddressOf Choose)
             AddHandler _grid.CellDoubleClick, Sub() Guard(AddressOf Choose)
             RefreshUIPart()
         End Sub
 
+        ''' <summary>The codes (first column) and their descriptions.</summary>
+        Protected MustOverride Function GetCodes() As DataTable
+
+        Protected MustOverride Sub SwitchTo(code As String)
+
         Public Overrides Sub RefreshUIPart()
-            _grid.DataSource = Helper.ConnectionFactory.GetTable("SELECT db_code, descriptn FROM pbs_DB ORDER BY db_code")
+            _grid.DataSource = GetCodes()
         End Sub
 
         Private Sub Choose()
-            If _grid.CurrentRow IsNot Nothing Then SelectEntity(_grid.CurrentRow.Cells(0).Value)
+            If _grid.CurrentRow IsNot Nothing Then Choose(_grid.CurrentRow.Cells(0).Value)
         End Sub
 
-        ''' <summary>Makes the entity current, has the shell reload its header and trees, and closes.</summary>
-        Public Sub SelectEntity(code As String)
-            BO.CD.ChangeDB(code, True, True)
+        Protected Sub Choose(code As String)
+            SwitchTo(code)
             Helper.UIServices.RunURLService.Run(New Helper.pbsCmdArgs("Reload"))
             Close()
         End Sub
     End Class
 
+    ''' <summary>CD_EXE: lists the business entities and switches to the chosen one.</summary>
+    Public Class CDUI
+        Inherits CodeChooserUI
+
+        Public Sub New()
+            MyBase.New("CD_EXE", "Change Database", "pbs.BO.PS.CD")
+        End Sub
+
+        Protected Overrides Function GetCodes() As DataTable
+            Return Helper.ConnectionFactory.GetTable("SELECT db_code, descriptn FROM pbs_DB ORDER BY db_code")
+        End Function
+
+        Protected Overrides Sub SwitchTo(code As String)
+            BO.CD.ChangeDB(code, True, True)
+        End Sub
+
+        Public Sub SelectEntity(code As String)
+            Choose(code)
+        End Sub
+    End Class
+
     ''' <summary>CB: lists the current entity's ledgers and switches to the chosen one.</summary>
     Public Class CBUI
-        Inherits UIPart
-
-        Private ReadOnly _grid As DataGridView
+        Inherits CodeChooserUI
 
         Public Sub New()
             MyBase.New("CB", "Change Ledger", "pbs.BO.PS.CB")
-            _grid = AddGrid(True)
-            AddButton("Select", AddressOf Choose)
-            AddHandler _grid.CellDoubleClick, Sub() Guard(AddressOf Choose)
-            RefreshUIPart()
         End Sub
 
-        Public Overrides Sub RefreshUIPart()
-            _grid.DataSource = Helper.ConnectionFactory.GetTable("SELECT ldg_code, descriptn FROM pbs_LDG WHERE db_code = @p0 ORDER BY ldg_code",
-                                                                 Helper.Context.pbsContext.CurrentBECode)
-        End Sub
+        Protected Overrides Function GetCodes() As DataTable
+            Return Helper.ConnectionFactory.GetTable("SELECT ldg_code, descriptn FROM pbs_LDG WHERE db_code = @p0 ORDER BY ldg_code",
+                                                     Helper.Context.pbsContext.CurrentBECode)
+        End Function
 
-        Private Sub Choose()
-            If _grid.CurrentRow IsNot Nothing Then SelectLedger(_grid.CurrentRow.Cells(0).Value)
+        Protected Overrides Sub SwitchTo(code As String)
+            BO.LA.BD.SwitchLedger(code)
         End Sub
 
         Public Sub SelectLedger(code As String)
-            BO.LA.BD.SwitchLedger(code)
-            Helper.UIServices.RunURLService.Run(New Helper.pbsCmdArgs("Reload"))
-            Close()
+            Choose(code)
         End Sub
     End Class
 
