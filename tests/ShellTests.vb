@@ -375,8 +375,9 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job13_ShellCommands_DebugTranslateStylesBatchNumbersAndRefresh()
+    Public Sub Job13_ShellCommands_DebugTranslateStylesBatchNumbersRefreshAndPin()
         Dim p = Bare()
+        Dim bat As String = Nothing, lnk As String = Nothing
         Try
             Cmd(p, "debugmode")
             Assert.True(pbsContext.DebugMode)
@@ -399,7 +400,21 @@ Public Class ShellTests
             Assert.Equal(0L, Scalar("SELECT last_no FROM pbs_BATCHNO"))
             Cmd(p, "REFRESH")
             Assert.Contains("ADMIN@", p.txtUserInfo.Text)
+
+            Dim dir = pbs.My.MyProject.Application.Info.DirectoryPath
+            bat = IO.Path.Combine(dir, "Phoebus35_TEST.bat")
+            lnk = IO.Path.Combine(CreateObject("WScript.Shell").SpecialFolders("Desktop"), "Phoebus35_TEST.lnk")
+            IO.File.Delete(lnk)
+            Using TestDb.AutoClose(DialogResult.OK, Sub(f) f.Controls.OfType(Of ListBox).Single().SelectedItem = "TEST")
+                p.LaunchCmd("PIN", Nothing)
+            End Using
+            Dim started = IO.File.ReadAllLines(bat).Single(Function(l) l.StartsWith("START ")).Split(" "c)
+            Assert.Equal("TEST", started(2))
+            Assert.True(IO.File.Exists(IO.Path.Combine(dir, started(1))), started(1))
+            Assert.True(IO.File.Exists(lnk))
         Finally
+            If bat IsNot Nothing Then IO.File.Delete(bat)
+            If lnk IsNot Nothing Then IO.File.Delete(lnk)
             pbsContext.DebugMode = False
             p.Dispose()
         End Try
