@@ -534,9 +534,9 @@ Partial Public Class Phoebus
     Private Sub OpenLocalReportFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenLocalReportFolderToolStripMenuItem.Click
         Try
             Dim sRepespite As String = pbs.BO.FlexcelRepository.GetTemplateFolder
-            ' Process.Start opens the template folder in the Windows shell. Failures are logged
-            ' only.
-            System.Diagnostics.Process.Start(sRepespite)
+            ' Process_Launcher opens the template folder in the system's file browser. Failures are
+            ' logged only.
+            UI.Process_Launcher.Process_Start(sRepespite)
         Catch ex As Exception
             TextLogger.Log(ex)
         End Try

@@ -11,14 +11,14 @@ Partial Public Class Phoebus
     Implements pbs.Helper.UIServices.IAlertService
 
     ''' <summary>
-    ''' Process.Start on a folder path opens it in the shell's file browser. Any failure, such as a
+    ''' Process_Launcher opens the folder in the system's file browser. Any failure, such as a
     ''' missing folder, is only written to the log and never shown to the user.
     ''' </summary>
     Private Sub OpenLogFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenLogFolderToolStripMenuItem.Click
         Try
             Dim log_folder As String = FileRepository.GetLogFolder
 
-            System.Diagnostics.Process.Start(log_folder)
+            UI.Process_Launcher.Process_Start(log_folder)
 
         Catch ex As Exception
             TextLogger.Log(ex)

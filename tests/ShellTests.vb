@@ -496,6 +496,32 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub Job14_OpenFolders_TheLogAndTemplateFoldersGoToTheOpener()
+        Dim p = Bare()
+        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "pbs-opener-" & Guid.NewGuid().ToString("N"))
+        Dim path0 = Environment.GetEnvironmentVariable("PATH")
+        Try
+            Dim opener = IO.Path.Combine(IO.Directory.CreateDirectory(bin).FullName, "xdg-open"), rec = IO.Path.Combine(bin, "opened")
+            IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & rec & "'" & vbLf)
+            Diagnostics.Process.Start("chmod", "+x " & opener).WaitForExit()
+            Environment.SetEnvironmentVariable("PATH", bin & IO.Path.PathSeparator & path0)
+            p.OpenLogFolderToolStripMenuItem.PerformClick()
+            p.OpenLocalReportFolderToolStripMenuItem.PerformClick()
+            Dim opened As String() = {}
+            For i = 1 To 50
+                If IO.File.Exists(rec) Then opened = IO.File.ReadAllLines(rec)
+                If opened.Length = 2 Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.Equal({pbs.Helper.FileRepository.GetLogFolder, FlexcelRepository.GetTemplateFolder}.OrderBy(Function(x) x), opened.OrderBy(Function(x) x))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+            If IO.Directory.Exists(bin) Then IO.Directory.Delete(bin, True)
+            p.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Job15_Settings_AChangeIsStoredAndShownAgain_AMissingFolderIsRefused()
         TestDb.Reset()
         Dim xlsx0 = SettingsProvider.XLSX, folder0 = FolderProvider.DefaultFolder
