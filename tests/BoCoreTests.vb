@@ -61,30 +61,37 @@ Public Class BoCoreTests
     End Sub
 
     <Fact>
-    Public Sub FirstInstallCreatesTablesAndAdminThenNothing()
+    Public Sub FirstInstall_SignInTablesBeforeTheLogin_TheRestOnlyThroughTheFullVerifyOrTheFlag()
         TestDb.Exec("DROP SCHEMA public CASCADE; CREATE SCHEMA public")
         Assert.False(BO.DB.DatabaseHelpers.UserTableExists)
         Dim msg As String = Nothing
         BO.DBO.CheckAndRepairDatabase(msg)
-        Assert.Contains("pbs_USERS", msg)
-        Assert.Contains("pbs_RFMSC", msg)
-        Assert.True(BO.DB.DatabaseHelpers.TableExists("pbs_RFMSC"))
+        Assert.Equal("Tables created: pbs_USERS, pbs_ROLES, pbs_ALOG, pbs_UTR" & Environment.NewLine & "User ADMIN created with an empty password", msg)
+        Assert.False(BO.DB.DatabaseHelpers.TableExists("pbs_RFMSC"))
         Dim users = Helper.ConnectionFactory.GetTable("SELECT u.user_code, u.password_hash, u.never_login, r.is_admin FROM pbs_USERS u JOIN pbs_ROLES r ON r.role_id = u.role_id")
         Assert.Equal(1, users.Rows.Count)
         Assert.Equal("ADMIN", users.Rows(0)(0))
         Assert.Equal(UsrMan.pbsPrincipal.HashPassword(""), users.Rows(0)(1))
         Assert.True(CBool(users.Rows(0)(2)) AndAlso CBool(users.Rows(0)(3)))
 
+        ' A database with the user table gets nothing before the login, and from the entity check only while the flag is set.
         BO.DBO.CheckAndRepairDatabase(msg)
         Assert.Equal("", msg)
-        Assert.Equal("Database is up to date", BO.DBO.VerifyingAndRepair_All_DBOs())
-        Assert.Equal(1L, Helper.ConnectionFactory.ExecuteScalar("SELECT count(*) FROM pbs_USERS"))
-
-        ' A database with users but without pbs_RFMSC only gets that table.
-        TestDb.Exec("DROP TABLE pbs_RFMSC")
+        BO.DBO.VerifyAndRepair_CurrentEntity()
+        Assert.False(BO.DB.DatabaseHelpers.TableExists("pbs_RFMSC"))
         msg = BO.DBO.VerifyingAndRepair_All_DBOs()
         Assert.Contains("pbs_RFMSC", msg)
         Assert.DoesNotContain("pbs_USERS", msg)
+        Assert.Equal("Database is up to date", BO.DBO.VerifyingAndRepair_All_DBOs())
+        Assert.Equal(1L, Helper.ConnectionFactory.ExecuteScalar("SELECT count(*) FROM pbs_USERS"))
+        TestDb.Exec("DROP TABLE pbs_RFMSC")
+        BO.SettingsProvider._Check_Integrity_On_Start = True
+        Try
+            BO.DBO.VerifyAndRepair_CurrentEntity()
+        Finally
+            BO.SettingsProvider._Check_Integrity_On_Start = False
+        End Try
+        Assert.True(BO.DB.DatabaseHelpers.TableExists("pbs_RFMSC"))
     End Sub
 
     <Fact>

@@ -23,17 +23,17 @@ Public Class ShellTests
         l.btnOK.PerformClick()
     End Sub
 
-    Friend Shared Function Answering() As IDisposable
+    Friend Shared Function Answering(Optional result As DialogResult = DialogResult.OK) As IDisposable
         Seen.Clear()
-        Return TestDb.AutoClose(DialogResult.OK, AddressOf Answer)
+        Return TestDb.AutoClose(result, AddressOf Answer)
     End Function
 
-    ''' <summary>Shows a new main window on a fresh database (prepare runs after the reset).</summary>
-    Friend Shared Function Start(Optional prepare As Action = Nothing) As Phoebus
+    ''' <summary>Shows a new main window on a fresh database (prepare runs after the reset); dialogs other than the login get result.</summary>
+    Friend Shared Function Start(Optional prepare As Action = Nothing, Optional result As DialogResult = DialogResult.OK) As Phoebus
         TestDb.Reset()
         prepare?.Invoke()
         Dim p = Main()
-        Using Answering()
+        Using Answering(result)
             p.Show()
             Application.DoEvents()
         End Using
@@ -135,12 +135,26 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job03_Install_PromptsForANewDatabase_InstallsAndRepairdbVerifiesAgain()
-        Dim p = Start(Sub() TestDb.Exec("DROP TABLE pbs_RFMSC"))
+    Public Sub Job03_Install_CancelInstallsNothing_OKAndANewDatabaseInstallAfterTheLogin_RepairdbVerifiesAgain()
+        ' Declined, with a default entity so that its check runs too: nothing is installed through the whole start.
+        Dim p = Start(Sub()
+                          TestDb.Exec("DROP TABLE pbs_RFMSC; INSERT INTO pbs_DB (db_code) VALUES ('B1'); UPDATE pbs_USERS SET default_db = 'B1'")
+                      End Sub, DialogResult.Cancel)
         Try
+            Assert.Contains("first time you launch Phoebus in this Database", Seen(0))
+            Assert.Equal("ADMIN", pbsContext.CurrentUserCode)
+            Assert.Equal("B1", pbsContext.CurrentBECode)
+            Assert.False(SettingsProvider._Check_Integrity_On_Start)
+            Assert.False(DB.DatabaseHelpers.TableExists("pbs_RFMSC"))
+            p.Dispose()
+            p = Start(Sub() TestDb.Exec("DROP TABLE pbs_RFMSC"))
             Assert.Contains("first time you launch Phoebus in this Database", Seen(0))
             Assert.True(SettingsProvider._Check_Integrity_On_Start)
             Assert.Equal(0L, Scalar("SELECT count(*) FROM pbs_RFMSC"))
+            p.Dispose()
+            SettingsProvider._Check_Integrity_On_Start = False
+            p = Start(Sub() TestDb.Exec("DROP SCHEMA public CASCADE; CREATE SCHEMA public"))
+            Assert.Equal("ADMIN", pbsContext.CurrentUserCode)
             p.txtStatus.Text = ""
             Cmd(p, "repairdb")
             Assert.Equal("Database is up to date", p.txtStatus.Text)

@@ -16,8 +16,7 @@ Public Module TestDb
         End If
         pbs.Helper.Connections._forceConnectionCode = "TEST"
         Exec("DROP SCHEMA public CASCADE; CREATE SCHEMA public")
-        Dim msg As String = String.Empty
-        pbs.BO.DBO.CheckAndRepairDatabase(msg)
+        pbs.BO.DBO.VerifyingAndRepair_All_DBOs()
         pbs.UsrMan.pbsPrincipal.Logout()
         pbs.Helper.Context.pbsContext.CurrentUserCode = String.Empty
         pbs.Helper.Context.pbsContext.CurrentBECode = "***"

@@ -4,21 +4,24 @@ Namespace BO
     ''' table is missing is run. A new user table gets the ADMIN user (empty password) and role.
     ''' </summary>
     Public Class DBO
+        ''' <summary>Before the login: a database without the user table gets what signing in needs; any other gets nothing.</summary>
         Public Shared Sub CheckAndRepairDatabase(ByRef msg As String)
-            msg = RepairTables()
+            msg = If(DB.DatabaseHelpers.UserTableExists, "", RepairTables(False, "pbs_USERS", "pbs_ROLES", "pbs_UTR", "pbs_ALOG"))
         End Sub
 
         Public Shared Function VerifyingAndRepair_All_DBOs() As String
-            Dim msg = RepairTables()
+            Dim msg = RepairTables(False)
             Return If(msg = "", "Database is up to date", msg)
         End Function
 
+        ''' <summary>Creates the missing tables only while SettingsProvider._Check_Integrity_On_Start is set; else logs them.</summary>
         Public Shared Sub VerifyAndRepair_CurrentEntity()
-            Dim msg = RepairTables()
+            Dim msg = RepairTables(Not SettingsProvider._Check_Integrity_On_Start)
             If msg <> "" Then Helper.TextLogger.Log(msg)
         End Sub
 
-        Private Shared Function RepairTables() As String
+        ''' <summary>Creates the missing tables (only those named, when any are), or with listOnly just names them.</summary>
+        Private Shared Function RepairTables(listOnly As Boolean, ParamArray only() As String) As String
             Dim sql As String
             Using s = GetType(DBO).Assembly.GetManifestResourceStream("pbs.BO.Schema.sql"), r As New IO.StreamReader(s)
                 sql = r.ReadToEnd
@@ -26,11 +29,12 @@ Namespace BO
             Dim created As New List(Of String)
             For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(sql, "^\s*CREATE TABLE\s+(\w+)[\s\S]*?;\s*$", Text.RegularExpressions.RegexOptions.Multiline)
                 Dim table = m.Groups(1).Value
-                If Not DB.DatabaseHelpers.TableExists(table) Then
-                    Helper.ConnectionFactory.ExecuteNonQuery(m.Value.Trim)
+                If (only.Length = 0 OrElse only.Contains(table)) AndAlso Not DB.DatabaseHelpers.TableExists(table) Then
+                    If Not listOnly Then Helper.ConnectionFactory.ExecuteNonQuery(m.Value.Trim)
                     created.Add(table)
                 End If
             Next
+            If listOnly Then Return If(created.Count = 0, "", "Tables missing: " & String.Join(", ", created))
             If created.Contains("pbs_USERS") Then
                 Helper.ConnectionFactory.ExecuteNonQuery("INSERT INTO pbs_ROLES (role_id, is_admin) VALUES (@p0, true) ON CONFLICT (role_id) DO NOTHING", "ADMIN")
                 Helper.ConnectionFactory.ExecuteNonQuery("INSERT INTO pbs_USERS (user_code, password_hash, role_id, never_login) VALUES (@p0, @p1, @p0, true)", "ADMIN", UsrMan.pbsPrincipal.HashPassword(""))
