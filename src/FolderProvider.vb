@@ -105,7 +105,7 @@ Public Class FolderProvider
                 _userFolder = value
                 FileRepository.UserFolder = value
                 Try
-                    If Not String.IsNullOrEmpty(_defaultFolder) Then
+                    If Not String.IsNullOrEmpty(_userFolder) Then
                         If Not My.Computer.FileSystem.DirectoryExists(_userFolder) Then My.Computer.FileSystem.CreateDirectory(_userFolder)
                     End If
                 Catch ex As Exception

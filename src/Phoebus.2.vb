@@ -20,7 +20,7 @@ Partial Public Class Phoebus
 #Region " User Interface Implementation "
 
     ''' <summary>
-    ''' Any failure ends the shortcut creation silently, with no message or log entry.
+    ''' Any failure ends the shortcut creation, and is logged and shown.
     ''' </summary>
     Private Sub CreateShortCut()
         Try
@@ -55,6 +55,7 @@ Partial Public Class Phoebus
             MyShortcut.Save
 
         Catch ex As Exception
+            DisplayException(ex)
         End Try
     End Sub
 

@@ -51,7 +51,7 @@ Partial Public Class Phoebus
 		'Must be common screen
 		If Not modList.Contains("WF") Then modList.Add("WF")
 		If Not modList.Contains("PS") Then modList.Add("PS")
-		modList.AddRange(_SerialInfo.SerializedModulesDictionary.Keys)
+		modList.AddRange(_SerialInfo.SerializedModulesDictionary.Keys.Except(modList))
 		If modList.Contains("XL") Then
 			modList.Remove("XL")
 		End If

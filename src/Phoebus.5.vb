@@ -85,8 +85,9 @@ Partial Public Class Phoebus
     End Property
 
     Private Sub PhoebusGround_SplitterMoved(sender As Object, e As SplitterEventArgs) Handles PhoebusGround.SplitterMoved
-        If _isCalledFromPhoebusSystem Then Return
-        ' Only the width is updated. The stored height stays as it was.
+        ' The mini width that ToggleNavigator sets is not kept: only a full width is saved. Only the
+        ' width is updated. The stored height stays as it was.
+        If _isCalledFromPhoebusSystem OrElse Navigator.NavigatorMode = NavigatorMode.OutlookMini Then Return
         My.Settings.NavigatorSize = New System.Drawing.Size(PhoebusGround.SplitterDistance, My.Settings.NavigatorSize.Height)
         _width = PhoebusGround.SplitterDistance
     End Sub
@@ -203,6 +204,8 @@ Partial Public Class Phoebus
             Set_Current_Skin(MnuSkinCustom.Name)
         Catch ex As Exception
             DisplayException(ex)
+            ' A failed import puts back the skin in use, unless that is this very custom file.
+            If SettingsProvider._Current_Skin_Mode <> MnuSkinCustom.Name OrElse IFileName <> SettingsProvider._Current_Skin_File Then LoadDefaultSkin()
         End Try
     End Sub
 
@@ -264,16 +267,16 @@ Partial Public Class Phoebus
             ' A "PBF_" prefix marks a form id and "DBL_" marks a dashboard id. Any other node name
             ' is used as a command.
             Case e.Node.Name.StartsWith("PBF_", StringComparison.OrdinalIgnoreCase)
-                LaunchCmd("FORM", New pbsCmdArgs("FORM") With {._ID = e.Node.Name.Replace("PBF_", String.Empty)}, Nothing)
+                LaunchCmd("FORM", New pbsCmdArgs("FORM") With {._ID = e.Node.Name.Substring(4)}, Nothing)
             Case e.Node.Name.StartsWith("DBL_", StringComparison.OrdinalIgnoreCase)
                 Dim p As UIPart = GetExistingPartById("DDBUI")
                 ' An open dashboard part is reused and pointed at the new dashboard rather than
                 ' opening a second one.
                 If p IsNot Nothing AndAlso TypeOf (p) Is Gadget.DDBUI Then
                     VisibilizePart(p)
-                    DirectCast(p, Gadget.DDBUI).RunURLCommand("DDB", e.Node.Name.Replace("DBL_", String.Empty), "", Nothing)
+                    DirectCast(p, Gadget.DDBUI).RunURLCommand("DDB", e.Node.Name.Substring(4), "", Nothing)
                 Else
-                    LaunchCmd("DDB", New pbsCmdArgs("DDB") With {._ID = e.Node.Name.Replace("DBL_", String.Empty)}, Nothing)
+                    LaunchCmd("DDB", New pbsCmdArgs("DDB") With {._ID = e.Node.Name.Substring(4)}, Nothing)
                 End If
             Case Else
                 LaunchCmd(e.Node.Name, Nothing, Nothing)
@@ -415,6 +418,7 @@ Partial Public Class Phoebus
                         info.SerialMsg = ResStr("Unregistered")
                     End Try
                     info.ShowDialog()
+                    info.Dispose()
                 Case "ToggleNavigator"
                     ToggleNavigator()
                 Case mnuParameters.Name

@@ -131,6 +131,7 @@ Partial Public Class Phoebus
                         Dim serverdir As String = BO.FlexelReporter._ServerReportTemplatesFolder
                         If Not My.Computer.FileSystem.DirectoryExists(serverdir) Then
                             UI.ConfirmDialog.Confirm(SatResourceProxy.ResStr("Folder {0} is not accessible"), serverdir)
+                            Exit Select
                         End If
 
                         For Each tpl As String In My.Computer.FileSystem.GetFiles(serverdir)
@@ -193,7 +194,7 @@ Partial Public Class Phoebus
                             ' Analyser parts never open as a tab. A window value of exactly "2"
                             ' makes the separate window modal.
                             If TypeOf uiPart Is AnalyserUI Then
-                                If cmdArgs._window = "2" Then
+                                If cmdArgs IsNot Nothing AndAlso cmdArgs._window = "2" Then
                                     PartHostingForm.ShowPartForm(uiPart, True, "", FormClosingHandler, Nothing)
                                 Else
                                     PartHostingForm.ShowPartForm(uiPart, False, "", FormClosingHandler, Nothing)

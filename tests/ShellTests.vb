@@ -313,6 +313,13 @@ Public Class ShellTests
             Run(p, "Navigator_CloseAction", Nothing, Nothing)
             Assert.Equal(m0, p.Navigator.NavigatorMode)
             Assert.Equal(m0 = KN.NavigatorMode.OutlookFull, pbs.My.MySettings.Default.NavigatorFull)
+            ' The full width set before a trip to mini and back is the one restored and kept.
+            If m0 <> KN.NavigatorMode.OutlookFull Then Key(p, Keys.F3)
+            p.PhoebusGround.SplitterDistance = 300
+            Key(p, Keys.F3)
+            Key(p, Keys.F3)
+            Assert.Equal(300, p.PhoebusGround.SplitterDistance)
+            Assert.Equal(300, pbs.My.MySettings.Default.NavigatorSize.Width)
         Finally
             p.Dispose()
         End Try
