@@ -183,10 +183,10 @@ Namespace ComponentFactory.Krypton.Toolkit
             Set(value As Integer)
                 ' Kept apart from Panel1.Width, which a window system may not let reach 0. A change
                 ' made in code raises SplitterMoved, as a drag does.
-                Dim moved As Boolean = _distance <> Math.Max(value, _minSize)
+                Dim before As Integer = _distance
                 _distance = Math.Max(value, _minSize)
                 Panel1.Width = _distance
-                If moved Then RaiseEvent SplitterMoved(Me, New SplitterEventArgs(0, 0, _distance, 0))
+                If _distance <> before Then RaiseEvent SplitterMoved(Me, New SplitterEventArgs(0, 0, _distance, 0))
             End Set
         End Property
 
