@@ -1,4 +1,4 @@
-''' <summary>Issue 8: one test per job of PLAN.md, through the shell's own code.</summary>
+''' <summary>The shell's jobs, each through the shell's own code.</summary>
 Public Class ShellTests
 
     ''' <summary>Texts of the dialogs the fixture answered (see Answer).</summary>
@@ -94,7 +94,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job01_Start_ShowsTheMainWindowWithItsServices_AndASecondLaunchIsTold()
+    Public Sub Start_ShowsTheMainWindowWithItsServices_AndASecondLaunchIsTold()
         Dim p = Start()
         Try
             Assert.False(p.IsDisposed)
@@ -113,7 +113,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job02_DatabaseCheck_ABadConnectionIsToldAndTheWindowCloses()
+    Public Sub DatabaseCheck_ABadConnectionIsToldAndTheWindowCloses()
         TestDb.Reset()
         Dim list = CType(GetType(pbs.Helper.Connections).GetField("_entries", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), List(Of XElement))
         Dim bad = <Connection Code="BAD" Server="127.0.0.1" Port="1" Database="none" User="none" Password="none"/>
@@ -135,7 +135,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job03_Install_CancelInstallsNothing_OKAndANewDatabaseInstallAfterTheLogin_RepairdbVerifiesAgain()
+    Public Sub Install_CancelInstallsNothing_OKAndANewDatabaseInstallAfterTheLogin_RepairdbVerifiesAgain()
         ' Declined, with a default entity so that its check runs too: nothing is installed through the whole start.
         Dim p = Start(Sub()
                           TestDb.Exec("DROP TABLE pbs_RFMSC; INSERT INTO pbs_DB (db_code) VALUES ('B1'); UPDATE pbs_USERS SET default_db = 'B1'")
@@ -165,7 +165,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job04_Login_ASuccessIsRecordedAndAFirstLoginAsksForCP_CancelAndAWrongPasswordRefuse()
+    Public Sub Login_ASuccessIsRecordedAndAFirstLoginAsksForCP_CancelAndAWrongPasswordRefuse()
         Dim p = Start()
         Try
             Assert.Contains(Seen, Function(t) t.Contains("Please change your password"))
@@ -188,7 +188,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job05_Language_TheFlagMenusSwitchCultureAndRelabelThroughTheVocabulary()
+    Public Sub Language_TheFlagMenusSwitchCultureAndRelabelThroughTheVocabulary()
         Dim p = Start()
         Try
             TestDb.Exec("INSERT INTO pbs_VOCA (voca_key, lang, voca_text) VALUES ('Phoebus {2}: working@{0}-{1}', 'fr', 'Phoebus {2} : au travail@{0}-{1}'), ('Exiting', 'fr', 'Quitter')")
@@ -207,7 +207,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job06_DefaultEntityAndLedgerAreRestored_CDIsRefusedWhileATabIsOpen()
+    Public Sub DefaultEntityAndLedgerAreRestored_CDIsRefusedWhileATabIsOpen()
         Dim p = Start(Sub()
                           TestDb.Exec("INSERT INTO pbs_DB (db_code) VALUES ('B1'); INSERT INTO pbs_LDG (db_code, ldg_code) VALUES ('B1', 'L1'), ('B1', 'L2')")
                           TestDb.Exec("UPDATE pbs_USERS SET default_db = 'B1'")
@@ -228,7 +228,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job07_Licence_NoPagesNoParts_AboutSaysUnregistered()
+    Public Sub Licence_NoPagesNoParts_AboutSaysUnregistered()
         Dim p = Start()
         Try
             Assert.Equal(0, p.Navigator.Pages.Count)
@@ -247,7 +247,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job08_Trees_BehindTheLicence_BuiltAuthorisedFilledAndClicked()
+    Public Sub Trees_BehindTheLicence_BuiltAuthorisedFilledAndClicked()
         Dim p = Bare()
         Try
             TestDb.Exec("INSERT INTO pbs_LOOKUP (category, code, descriptn) VALUES ('WF_TAGS', 'T1', 'Tag one'), ('WF_TAGS', 'T2', 'Gone')")
@@ -302,7 +302,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job09_NavigatorToggle_F3AndTheCloseButtonSwitchFullAndMini_AndRememberIt()
+    Public Sub NavigatorToggle_F3AndTheCloseButtonSwitchFullAndMini_AndRememberIt()
         Dim p = Start()
         Try
             Dim m0 = p.Navigator.NavigatorMode
@@ -326,7 +326,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job10_Tabs_BehindTheLicence_OnePerIdMovedToAWindowAndClosedOnAPermissionChange()
+    Public Sub Tabs_BehindTheLicence_OnePerIdMovedToAWindowAndClosedOnAPermissionChange()
         Dim p = Bare()
         Try
             Using Answering()
@@ -356,7 +356,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job11_CommandPrompt_ATypedCommandRunsAndAnUnknownOneIsNotAccessible()
+    Public Sub CommandPrompt_ATypedCommandRunsAndAnUnknownOneIsNotAccessible()
         Dim p = Start()
         Dim layout0 = pbsContext.IsServerLayoutMode
         Try
@@ -376,7 +376,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job12_PartCommands_ReachTheLicenceGuard_DashboardNeedsAnEntity()
+    Public Sub PartCommands_ReachTheLicenceGuard_DashboardNeedsAnEntity()
         Dim p = Start()
         Try
             For Each c In {"CD_EXE", "CB", "CP", "VOCA", "WFTQ", "DDB", "FORM"}
@@ -396,7 +396,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job13_ShellCommands_DebugTranslateStylesBatchNumbersRefreshAndPin()
+    Public Sub ShellCommands_DebugTranslateStylesBatchNumbersRefreshAndPin()
         Dim p = Bare()
         Dim bat As String = Nothing, lnk As String = Nothing
         Try
@@ -442,7 +442,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job14_Skins_BuiltInEmbeddedImportedCustomAndABadFile()
+    Public Sub Skins_BuiltInEmbeddedImportedCustomAndABadFile()
         Dim p = Bare()
         Dim mode0 = SettingsProvider._Current_Skin_Mode, file0 = SettingsProvider._Current_Skin_File
         Dim good = IO.Path.GetTempFileName(), bad = IO.Path.GetTempFileName()
@@ -488,7 +488,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job14_Exit_AsksFirst_LogsOutClosesThePartsAndRemembersTheDashboard()
+    Public Sub Exit_AsksFirst_LogsOutClosesThePartsAndRemembersTheDashboard()
         Dim p = Start()
         Dim dash0 = pbs.My.MySettings.Default.LoadDashBoard
         Try
@@ -517,7 +517,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job14_OpenFolders_TheLogAndTemplateFoldersGoToTheOpener()
+    Public Sub OpenFolders_TheLogAndTemplateFoldersGoToTheOpener()
         Dim p = Bare()
         Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "pbs-opener-" & Guid.NewGuid().ToString("N"))
         Dim path0 = Environment.GetEnvironmentVariable("PATH")
@@ -543,7 +543,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job15_Settings_AChangeIsStoredAndShownAgain_AMissingFolderIsRefused()
+    Public Sub Settings_AChangeIsStoredAndShownAgain_AMissingFolderIsRefused()
         TestDb.Reset()
         Dim xlsx0 = SettingsProvider.XLSX, folder0 = FolderProvider.DefaultFolder
         Dim err As String = Nothing, shown As Boolean, dir As String = Nothing
@@ -583,7 +583,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job16_Folders_CreatedWrittenAtExitAndReadAtFirstUse()
+    Public Sub Folders_CreatedWrittenAtExitAndReadAtFirstUse()
         Dim p = Bare()
         Dim d0 = FolderProvider.DefaultFolder, u0 = FolderProvider.UserFolder
         Dim a = IO.Path.Combine(IO.Path.GetTempPath(), "pbs-folders-" & Guid.NewGuid().ToString("N"))
@@ -611,7 +611,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job17_Warning_ShownInTheStatusAndTheDialogUntilDontShowAgain()
+    Public Sub Warning_ShownInTheStatusAndTheDialogUntilDontShowAgain()
         Dim p = Bare()
         Dim shown As New List(Of String)
         Try
@@ -634,7 +634,7 @@ Public Class ShellTests
     End Sub
 
     <Fact>
-    Public Sub Job18_Services_AlertWaitingRunUrlLogInboxUnhandledAndRestyle()
+    Public Sub Services_AlertWaitingRunUrlLogInboxUnhandledAndRestyle()
         Dim p = Bare()
         Try
             pbs.Helper.UIServices.AlertService.RegisterUIService(p)

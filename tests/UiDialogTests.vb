@@ -1,4 +1,4 @@
-''' <summary>Issue 6: the UI dialogs and helpers.</summary>
+''' <summary>The UI dialogs and helpers.</summary>
 Public Class UiDialogTests
 
     <Fact>

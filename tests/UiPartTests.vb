@@ -1,4 +1,4 @@
-''' <summary>Issue 7: the UI parts, their factories and hosting window (called behind the licence guard).</summary>
+''' <summary>The UI parts, their factories and hosting window (called behind the licence guard).</summary>
 Public Class UiPartTests
 
     Public Sub New()
