@@ -63,7 +63,7 @@ Partial Public Class Phoebus
 
 
 #Region "Toolstrip/navigator Toggle"
-    Public Function NavigatorDefaultWith() As Integer
+    Public Function NavigatorDefaultWidth() As Integer
         ' The width never drops below 220. For example, a saved 150 gives 220 and a saved 300
         ' gives 300.
         Return System.Math.Max(220, _width)
@@ -226,7 +226,7 @@ Partial Public Class Phoebus
     ''' noted in expandFlag, and NodeMouseClick then repeats it with expandManualFlag set so it
     ''' passes through. treeloadingFlag lets the tree change freely while it is being filled.
     ''' </summary>
-    Private Sub TreeView1_BeforeCollapse(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
+    Private Sub TreeView_BeforeCollapse(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
         If treeloadingFlag Then Return
         If Not expandManualFlag Then
             e.Cancel = True
@@ -235,7 +235,7 @@ Partial Public Class Phoebus
         expandManualFlag = False
     End Sub
 
-    Private Sub TreeView1_BeforeExpand(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
+    Private Sub TreeView_BeforeExpand(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
         If treeloadingFlag Then Return
         If Not expandManualFlag Then
             e.Cancel = True
@@ -244,7 +244,7 @@ Partial Public Class Phoebus
         expandManualFlag = False
     End Sub
 
-    Private Sub TreeView1_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Private Sub TreeView_NodeMouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
         If expandFlag Then
             expandFlag = False
             ' Set before calling Collapse or Expand so that the Before handler lets this call
@@ -537,10 +537,10 @@ Partial Public Class Phoebus
 
     Private Sub OpenLocalReportFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenLocalReportFolderToolStripMenuItem.Click
         Try
-            Dim sRepespite As String = pbs.BO.FlexcelRepository.GetTemplateFolder
+            Dim templateFolder As String = pbs.BO.FlexcelRepository.GetTemplateFolder
             ' Process_Launcher opens the template folder in the system's file browser. Failures are
             ' logged only.
-            UI.Process_Launcher.Process_Start(sRepespite)
+            UI.Process_Launcher.Process_Start(templateFolder)
         Catch ex As Exception
             TextLogger.Log(ex)
         End Try

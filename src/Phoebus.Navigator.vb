@@ -108,9 +108,9 @@ Partial Public Class Phoebus
 		theTree.Dock = DockStyle.Fill
 
 		AddHandler theTree.NodeMouseDoubleClick, AddressOf TreeNodeClickHandler
-		AddHandler theTree.NodeMouseClick, AddressOf Me.TreeView1_NodeMouseClick
-		AddHandler theTree.BeforeCollapse, AddressOf Me.TreeView1_BeforeCollapse
-		AddHandler theTree.BeforeExpand, AddressOf Me.TreeView1_BeforeExpand
+		AddHandler theTree.NodeMouseClick, AddressOf Me.TreeView_NodeMouseClick
+		AddHandler theTree.BeforeCollapse, AddressOf Me.TreeView_BeforeCollapse
+		AddHandler theTree.BeforeExpand, AddressOf Me.TreeView_BeforeExpand
 		AddHandler theTree.KeyDown, AddressOf Me.TreeView_KeyDown
 		AddHandler theTree.NodeMouseHover, AddressOf Me.TreeView_NodeMouseHover
 		Navigator.Pages.Add(newPage)
@@ -136,7 +136,7 @@ Partial Public Class Phoebus
 			Exit Sub
 		End If
 		treeloadingFlag = True
-		_width = NavigatorDefaultWith()
+		_width = NavigatorDefaultWidth()
 		Navigator.Button.CloseButtonAction = CloseButtonAction.None
 		Navigator.Header.HeaderValuesPrimary.MapHeading = MapKryptonPageText.Text
 		Navigator.Button.CloseButtonDisplay = ButtonDisplay.Logic
@@ -414,7 +414,7 @@ Partial Public Class Phoebus
 		SwitchDashboard(Navigator.SelectedPage.Name)
 	End Sub
 
-	Private Sub PhoebusGround_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+	Private Sub Phoebus_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
 		Try
 			' F3, F12, F9 and F4 are kept by the main window. Every other key goes to the active

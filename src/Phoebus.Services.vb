@@ -191,14 +191,14 @@ Class ModuleInitilizers
         DataPortalClient.AppServerInfoService.RegisterAppServerInfoService(New Apps.AppServerConfig)
 
         Try
-            Dim s = pbsAssemblies.GetModuleInitializers.Values
-            For Each tp In s
+            Dim initializerTypes = pbsAssemblies.GetModuleInitializers.Values
+            For Each tp In initializerTypes
                 Try
                     ' Needs a public parameterless constructor. Types that don't implement
                     ' IModuleServices are skipped. A failure is reported, and the remaining types
                     ' still run.
-                    Dim s1 = TryCast(Activator.CreateInstance(tp), SPC.Services.Info.IModuleServices)
-                    s1?.AddModuleServices()
+                    Dim moduleServices = TryCast(Activator.CreateInstance(tp), SPC.Services.Info.IModuleServices)
+                    moduleServices?.AddModuleServices()
                 Catch ex As Exception
                     pbs.Helper.UIServices.AlertService.ShowError(ex)
                 End Try

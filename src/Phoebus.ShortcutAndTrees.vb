@@ -159,7 +159,7 @@ Partial Public Class Phoebus
 
 #End Region
 
-#Region " WF Dialogs TreeList "
+#Region " WF Dashboards TreeList "
 
     Private Const STR_DDB As String = "Dashboard"
 
@@ -206,33 +206,33 @@ Partial Public Class Phoebus
 
     Public Sub Update_DDB_TreeNode() Implements IPartHost.Update_DDB_TreeNode
         If Not _WF_UserForms_Tree Is Nothing Then
-            Dim _udfroot As System.Windows.Forms.TreeNode = GetDDBTreeNode()
+            Dim _ddbroot As System.Windows.Forms.TreeNode = GetDDBTreeNode()
 
             ' Clears the cache so the dashboard list is re-read from storage.
             DBLInfoList.InvalidateCache()
-            Dim FBinfolist As List(Of DBLInfo) _
+            Dim dashboardLinks As List(Of DBLInfo) _
                     = DBLInfoList.GetDBLInfoList.ToList
-            Dim _pblist = (From info In FBinfolist
+            Dim _dbllist = (From info In dashboardLinks
                      Order By info.DblId
                      Where Not info.Hide).Select(Function(info) info.DblId).ToList
-            If _pblist.Count = 0 Then
-                _udfroot.Remove()
+            If _dbllist.Count = 0 Then
+                _ddbroot.Remove()
             End If
             Dim _sdir As New List(Of System.Windows.Forms.TreeNode)
-            ScanAllNodes(_udfroot, _sdir)
+            ScanAllNodes(_ddbroot, _sdir)
 
             Dim _lstsrc = (From _str In _sdir Order By _str.Name Select _str.Name.Replace("DBL_", String.Empty)).ToList
-            Dim _difA = _pblist.Except(_lstsrc)
-            Dim _difB = _lstsrc.Except(_pblist)
+            Dim _difA = _dbllist.Except(_lstsrc)
+            Dim _difB = _lstsrc.Except(_dbllist)
 
             If _difA.Count <> 0 _
             OrElse _difB.Count <> 0 Then
 
                 ' Links with an empty ParentDbl are the top level; deeper links are added
                 ' recursively.
-                Dim _DDBparent = FBinfolist.Where(Function(itm) itm.ParentDbl = String.Empty).ToList
-                Rebuild_DDBNode(_udfroot, _DDBparent)
-                _udfroot.Expand()
+                Dim _DDBparent = dashboardLinks.Where(Function(itm) itm.ParentDbl = String.Empty).ToList
+                Rebuild_DDBNode(_ddbroot, _DDBparent)
+                _ddbroot.Expand()
 
             End If
         End If
@@ -267,7 +267,7 @@ Partial Public Class Phoebus
 
     Public Sub Update_WF_Nodes() Implements IPartHost.Update_WF_Nodes
         If Not _WF_UserForms_Tree Is Nothing Then
-            Dim _udfroot As System.Windows.Forms.TreeNode = GetWFTTreeNode()
+            Dim _wfroot As System.Windows.Forms.TreeNode = GetWFTTreeNode()
 
             Dim llist = LOOKUPInfoList.GetLOOKUPInfoList_ByCategory(
                         "WF_TAGS", False
@@ -280,7 +280,7 @@ Partial Public Class Phoebus
                     Select(Function(info) info.Code).ToList()
 
             Dim _sdir As New List(Of System.Windows.Forms.TreeNode)
-            With _udfroot
+            With _wfroot
                 ' Clearing detaches _WF_Setup as well. It was captured beforehand with its own
                 ' children, so it can be re-added below after "All Tasks".
                 .Nodes.Clear()

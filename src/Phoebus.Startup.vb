@@ -163,7 +163,7 @@ Partial Public Class Phoebus
     End Sub
 #End Region
 
-#Region "Phoebus when Closing: "
+#Region "Phoebus when Loading: "
     Private Sub Phoebus_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Registered first so that code running later in Load can reach the main form through the
         ' global context.
@@ -310,12 +310,12 @@ Partial Public Class Phoebus
 
     Private Sub ConnectToDefaultLedger()
         Try
-            Dim ireposotry As New INSTALRepository()
+            Dim repository As New INSTALRepository()
             ' Stored per user, e.g. user ADMIN reads "DefaultLDG:ADMIN". Without an entry the
             ' current ledger stays.
             Dim key As String = "DefaultLDG:" + pbsContext.CurrentUserCode
-            If ireposotry.DataExists(key) Then
-                Dim DefaultBE_LDG As String = ireposotry.LoadFromRepository(key, False)
+            If repository.DataExists(key) Then
+                Dim DefaultBE_LDG As String = repository.LoadFromRepository(key, False)
                 LA.BD.SwitchLedger(DefaultBE_LDG)
                 DisplayMsg(ResStr("Current Business Unit - Ledger is : {0}-{1}"), pbsContext.CurrentBECode, pbsContext.CurrentLDG)
                 ' The title bar and status buttons show the entity and ledger, so they are redrawn

@@ -1,6 +1,6 @@
 Partial Public Class Phoebus
 
-    ' Tree expand/collapse replay flags (see TreeView1_BeforeExpand) and the closing handler
+    ' Tree expand/collapse replay flags (see TreeView_BeforeExpand) and the closing handler
     ' passed to a command launched from PhoebusSystem.
     Private expandFlag As Boolean
     Private expandManualFlag As Boolean

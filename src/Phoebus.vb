@@ -384,8 +384,8 @@ Partial Public Class Phoebus
     End Sub
 
     Private Sub CloseUIPart(ByVal UIPartID As String)
-        Dim UIPart As pbs.UI.UIPart = GetExistingPartById(UIPartID)
-        If UIPart IsNot Nothing Then PartClose(UIPart)
+        Dim part As pbs.UI.UIPart = GetExistingPartById(UIPartID)
+        If part IsNot Nothing Then PartClose(part)
     End Sub
 
     ''' <summary>

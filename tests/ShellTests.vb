@@ -71,7 +71,7 @@ Public Class ShellTests
 
     Friend Shared Sub Key(p As Phoebus, k As Keys)
         Using Answering()
-            Run(p, "PhoebusGround_KeyDown", p, New KeyEventArgs(k))
+            Run(p, "Phoebus_KeyDown", p, New KeyEventArgs(k))
         End Using
     End Sub
 
@@ -238,7 +238,7 @@ Public Class ShellTests
             Assert.Equal(0, p.WorkSpaceNavigator.Pages.Count)
             Dim about As String = Nothing
             Using TestDb.AutoClose(DialogResult.OK, Sub(f) about = DirectCast(f, pbs.UI.infoDialog).SerialMsg)
-                Run(p, "PhoebusGround_KeyDown", p, New KeyEventArgs(Keys.F9))
+                Run(p, "Phoebus_KeyDown", p, New KeyEventArgs(Keys.F9))
             End Using
             Assert.Equal("Unregistered", about)
         Finally
