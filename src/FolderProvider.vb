@@ -83,7 +83,6 @@ Public Class FolderProvider
                     If Not String.IsNullOrEmpty(_defaultFolder) Then
                         If Not My.Computer.FileSystem.DirectoryExists(_defaultFolder) Then
                             My.Computer.FileSystem.CreateDirectory(_defaultFolder)
-                            My.Computer.FileSystem.CreateDirectory(_defaultFolder)
                         End If
                     End If
                 Catch ex As Exception

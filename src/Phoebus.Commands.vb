@@ -35,8 +35,7 @@ Partial Public Class Phoebus
 #Region "Navigator, WorkSpace..."
 
     Private Sub NavigatorMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_NavigatorMode.Click
-        Dim o As Object = New KryptonNavigatorProxy(WorkSpaceNavigator)
-        PropertiesDialog.ShowPropertiesOf(o)
+        PropertiesDialog.ShowPropertiesOf(New KryptonNavigatorProxy(WorkSpaceNavigator))
     End Sub
 
 #End Region
@@ -71,7 +70,7 @@ Partial Public Class Phoebus
 
     Public Property NavigatorDefaultMode() As NavigatorMode
         Get
-            Return CType(IIf(My.Settings.NavigatorFull, NavigatorMode.OutlookFull, NavigatorMode.OutlookMini), NavigatorMode)
+            Return If(My.Settings.NavigatorFull, NavigatorMode.OutlookFull, NavigatorMode.OutlookMini)
         End Get
         Set(ByVal Value As NavigatorMode)
             If _isCalledFromPhoebusSystem Then Return

@@ -495,7 +495,7 @@ Partial Class Phoebus
         Me.Navigator.Header.HeaderValuesSecondary.Image = Nothing
         Me.Navigator.Location = New System.Drawing.Point(0, 0)
         Me.Navigator.Name = "Navigator"
-        Me.Navigator.NavigatorMode = CType(13, ComponentFactory.Krypton.Navigator.NavigatorMode)
+        Me.Navigator.NavigatorMode = ComponentFactory.Krypton.Navigator.NavigatorMode.OutlookFull
         Me.Navigator.OverrideFocus.RibbonTab.TabDraw.BackColor1 = System.Drawing.Color.Empty
         Me.Navigator.OverrideFocus.RibbonTab.TabDraw.BackColor2 = System.Drawing.Color.Empty
         Me.Navigator.OverrideFocus.RibbonTab.TabDraw.BackColor3 = System.Drawing.Color.Empty

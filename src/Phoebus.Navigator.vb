@@ -286,9 +286,7 @@ Partial Public Class Phoebus
 			' A leaf's Tag is the permission command that is checked. An unauthorized leaf is
 			' removed.
 			Dim Cmd As String = n.Tag
-			Dim hasAuthorized As Boolean = UsrMan.Permission.isPermited(Cmd)
-			If hasAuthorized Then
-			Else
+			If Not UsrMan.Permission.isPermited(Cmd) Then
 				RemoveList.Add(n)
 			End If
 		End If
@@ -443,8 +441,7 @@ Partial Public Class Phoebus
 	Private Sub MenuItems_Click(sender As Object, e As EventArgs) Handles mnuParameters.Click, mnuCD.Click, mnuCP.Click, MnuSkinSystem.Click, MnuSkinOffice2003.Click, MnuSkinVistaBlue.Click, MnuSkinVistaBlack.Click, MnuSkinVistaGray.Click, MnuSkinCustom.Click, MnuImportSkin.Click, Exiting.Click, mnuSkinSparkleBlue.Click, mnuSkinSparkleOrange.Click, mnuSkinSparklePurple.Click, mnuFlagEN.Click, mnuFlagVI.Click, mnuAbout.Click, Dashboard.Click, mnuEmbededSkin.Click, mnuFlagRU.Click, mnuRefreshRefData.Click, miniHome.Click, mnuVocabulary.Click, mnuSerialization.Click, Inbox.Click, mnuFlagFR.Click
 		' The menu item's Name is the command key, so renaming a menu item changes the command it
 		' routes.
-		Dim ctrName As String = sender.Name
-		CommandRouting(ctrName)
+		CommandRouting(sender.Name)
 	End Sub
 
 	Private Sub btsBE_Click(sender As Object, e As EventArgs) Handles btsBE.Click

@@ -38,7 +38,6 @@ Partial Public Class Phoebus
             CreateBat(_file, _conn)
 
             Dim WsShell As Object = CreateObject("WScript.Shell")
-            WsShell = CreateObject("WScript.Shell")
 
             Dim DesktopPath
             DesktopPath = WsShell.SpecialFolders("Desktop")
@@ -273,13 +272,6 @@ Partial Public Class Phoebus
                         "WF_TAGS", False
                          )
 
-            Dim FBinfolist As List(Of String)
-            FBinfolist = llist _
-                    .OrderBy(Function(info) info.Code) _
-                    .Where(Function(info) info.Suspense <> "Y").
-                    Select(Function(info) info.Code).ToList()
-
-            Dim _sdir As New List(Of System.Windows.Forms.TreeNode)
             With _wfroot
                 ' Clearing detaches _WF_Setup as well. It was captured beforehand with its own
                 ' children, so it can be re-added below after "All Tasks".
@@ -302,7 +294,7 @@ Partial Public Class Phoebus
                     End If
                 Next
 
-                Node = .Nodes.Add("WFALL", "All Tasks")
+                .Nodes.Add("WFALL", "All Tasks")
 
                 If Not _WF_Setup Is Nothing Then
                     .Nodes.Add(_WF_Setup)

@@ -106,8 +106,6 @@ Partial Public Class Phoebus
 
         DBConnectionService.RegisterService(New DBConnectionStringService())
 
-        Helper.DataServices.VariablesService.RegisterService(New BO.VariablesService())
-
         Helper.UIServices.WaitingPanelService.RegisterUIService(New WaitingPanelService())
 
         Helper.UIServices.RunURLService.RegisterUIService(New RunURLService())

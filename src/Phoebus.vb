@@ -109,7 +109,7 @@ Partial Public Class Phoebus
                     Update_DDB_TreeNode()
                 Case "CloseUIPart", "CLOSEUI", "CLOSEPART"
                     CloseUIPart(cmdArgs.ID)
-                Case "REFRESH", "Refresh", "Refresh", "Reset"
+                Case "REFRESH", "Refresh", "Reset"
                     Me.Cursor = Cursors.WaitCursor
                     MakeUpWorkSpaceNavigator()
                     MakeUpStatusBar()

@@ -161,7 +161,7 @@ Public Class SettingDialog
     End Sub
 
     Private Sub SettingDialog_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Localization.Localize(CType(Me, Control))
+        Localization.Localize(Me)
 
         ' Assigning Checked raises CheckedChanged when the value changes, and that handler writes
         ' straight back to SettingsProvider. Because of this, the order of the assignments below

@@ -4,7 +4,6 @@ Imports pbs.Helper
 Public Class SkinDialog
 
     Private Sub SkinDialog_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        Dim img = SatResourceProxy.ResImg("Format", Nothing)
         Me.Icon = SatResourceProxy.ResIco("Format")
     End Sub
 
